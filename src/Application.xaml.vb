@@ -1,0 +1,5 @@
+Imports Csla
+
+Partial Public Class Application
+
+End Class
