@@ -14,9 +14,7 @@ Public Class OrderList
     End Sub
 
     Public Shared Function Load(ByVal filterString As String) As OrderList
-        Dim crit = New Criteria(filterString)
-        Dim obj As OrderList = DataPortal.Fetch(Of OrderList)(crit)
-        Return obj
+        Return DataPortal.Fetch(Of OrderList)(New Criteria(filterString))
     End Function
 
 #End Region
@@ -44,12 +42,9 @@ Public Class OrderList
         ' Adds are rejected while the list is read-only, so unlock it first.
         Me.IsReadOnly = False
         Try
-            Dim [single] As New OrderInfo("O1131-00234", New DateTime(2011, 8, 12), "Hamburg", "Bielefeld")
-            Me.Add([single]) ' direct add to the fields shows filtering issue but setting all data at once does not!
-            [single] = New OrderInfo("O1134-02567", New DateTime(2011, 8, 17), "Werl", "Paderborn")
-            Me.Add([single])
-            [single] = New OrderInfo("O1129-00234", New DateTime(2011, 8, 23), "Duisburg", "Gelsenkirchen")
-            Me.Add([single])
+            Me.Add(New OrderInfo("O1131-00234", New DateTime(2011, 8, 12), "Hamburg", "Bielefeld")) ' direct add to the fields shows filtering issue but setting all data at once does not!
+            Me.Add(New OrderInfo("O1134-02567", New DateTime(2011, 8, 17), "Werl", "Paderborn"))
+            Me.Add(New OrderInfo("O1129-00234", New DateTime(2011, 8, 23), "Duisburg", "Gelsenkirchen"))
         Finally
             ' Runs even if an Add throws, so the list is always locked again.
             Me.RaiseListChangedEvents = True
