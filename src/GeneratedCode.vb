@@ -23,7 +23,7 @@ Public Class OrderList
     ''' Serializable because the data portal may send the criteria across to run the fetch.
     ''' </summary>
     <Serializable()> _
- Private class Criteria
+    Private Class Criteria
         Public Property FilterString As String = ""
 
         Private Sub New()

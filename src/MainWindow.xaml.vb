@@ -1,4 +1,4 @@
-Imports c1.WPF.DataGrid
+Imports C1.WPF.DataGrid
 Imports Csla
 
 Public Class MainWindow
